@@ -1,0 +1,128 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class SheetTests
+    ''' <summary>アプリケーション フレームワークでプログラムを起動し、メイン画面が出たら job を実行する</summary>
+    Private Shared Sub RunProgram(job As Action(Of frmCSheet))
+        Dim app As New Global.CSheet.My.MyApplication()
+        Dim failure As Exception = Nothing
+        Dim onIdle As EventHandler = Nothing
+        onIdle = Sub()
+                     RemoveHandler Application.Idle, onIdle
+                     Dim sheet = DirectCast(app.ApplicationContext.MainForm, frmCSheet)
+                     Try
+                         job(sheet)
+                     Catch ex As Exception
+                         failure = ex
+                     End Try
+                     If Not sheet.IsDisposed Then sheet.Close()
+                 End Sub
+        AddHandler Application.Idle, onIdle
+        app.Run(New String() {})
+        If failure IsNot Nothing Then Throw failure
+    End Sub
+
+    ''' <summary>Windows と同じく、画面座標を LParam に詰めたメッセージを WndProc に送る</summary>
+    Private Shared Function Deliver(sheet As frmCSheet, msg As Integer, x As Integer, y As Integer) As Integer
+        Dim args As Object() = {Message.Create(sheet.Handle, msg, IntPtr.Zero, New IntPtr((y << 16) Or (x And &HFFFF)))}
+        GetType(frmCSheet).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(sheet, args)
+        Return CType(args(0), Message).Result.ToInt32()
+    End Function
+
+    Private Shared Sub WaitFor(condition As Func(Of Boolean))
+        Dim until = DateTime.Now.AddSeconds(5)
+        Do Until condition() OrElse DateTime.Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    <Fact>
+    Public Sub StartsAsDesigned()
+        RunProgram(Sub(sheet)
+                       Assert.True(sheet.Visible)
+                       Assert.Equal(FormBorderStyle.None, sheet.FormBorderStyle)
+                       Assert.True(sheet.TopMost)
+                       Assert.Equal(0.9R, sheet.Opacity, 2)
+                       Assert.Equal(Color.Green, sheet.BackColor)
+                       Assert.NotNull(sheet.Icon)
+                   End Sub)
+    End Sub
+
+    ' Points on the 3 x 3 grid of a sheet: 0 = the left or top edge, 1 = inside, 2 = the right or bottom edge.
+    <Theory>
+    <InlineData(1, 1, 2)>
+    <InlineData(0, 1, 10)>
+    <InlineData(2, 1, 11)>
+    <InlineData(1, 0, 12)>
+    <InlineData(1, 2, 15)>
+    <InlineData(0, 0, 13)>
+    <InlineData(2, 0, 14)>
+    <InlineData(0, 2, 16)>
+    <InlineData(2, 2, 17)>
+    Public Sub HitTestDragsInsideAndResizesAtEdgesAndCorners(column As Integer, row As Integer, expected As Integer)
+        RunProgram(Sub(sheet)
+                       Dim x = {0, sheet.Width \ 2, sheet.Width - 1}(column)
+                       Dim y = {0, sheet.Height \ 2, sheet.Height - 1}(row)
+                       Assert.Equal(expected, Deliver(sheet, &H84, sheet.Left + x, sheet.Top + y))
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HitTestAtNegativeScreenCoordinates()
+        RunProgram(Sub(sheet)
+                       sheet.Location = New Point(-600, -500)
+                       Assert.Equal(2, Deliver(sheet, &H84, -600 + sheet.Width \ 2, -500 + sheet.Height \ 2))
+                       Assert.Equal(13, Deliver(sheet, &H84, -600, -500))
+                       Assert.Equal(17, Deliver(sheet, &H84, -600 + sheet.Width - 1, -500 + sheet.Height - 1))
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RightClickShowsMenuAtScreenPoint()
+        RunProgram(Sub(sheet)
+                       Deliver(sheet, &HA4, 200, 150)
+                       Assert.True(sheet.cmsPopup.Visible)
+                       Assert.Equal(New Point(200, 150), sheet.cmsPopup.Location)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DoubleClickMinimises()
+        RunProgram(Sub(sheet)
+                       Deliver(sheet, &HA3, sheet.Left + 10, sheet.Top + 10)
+                       WaitFor(Function() sheet.WindowState = FormWindowState.Minimized)
+                       Assert.Equal(FormWindowState.Minimized, sheet.WindowState)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RedAndGreenSwapColourAndChecks()
+        RunProgram(Sub(sheet)
+                       sheet.tsmiRed.PerformClick()
+                       Assert.Equal(Color.Red, sheet.BackColor)
+                       Assert.True(sheet.tsmiRed.Checked)
+                       Assert.False(sheet.tsmiGreen.Checked)
+                       sheet.tsmiGreen.PerformClick()
+                       Assert.Equal(Color.Green, sheet.BackColor)
+                       Assert.False(sheet.tsmiRed.Checked)
+                       Assert.True(sheet.tsmiGreen.Checked)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MinimiseMenuMinimises()
+        RunProgram(Sub(sheet)
+                       sheet.tsmiMini.PerformClick()
+                       WaitFor(Function() sheet.WindowState = FormWindowState.Minimized)
+                       Assert.Equal(FormWindowState.Minimized, sheet.WindowState)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExitClosesSheetAndEndsProgram()
+        RunProgram(Sub(sheet)
+                       sheet.stmiExit.PerformClick()
+                       Assert.True(sheet.IsDisposed)
+                   End Sub)
+    End Sub
+End Class

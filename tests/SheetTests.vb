@@ -28,12 +28,14 @@ Public Class SheetTests
         Return CType(args(0), Message).Result.ToInt32()
     End Function
 
-    Private Shared Sub WaitFor(condition As Func(Of Boolean))
+    ''' <summary>ウィンドウ マネージャの応答を待って、最小化されたことを確かめる</summary>
+    Private Shared Sub AssertMinimised(sheet As frmCSheet)
         Dim until = DateTime.Now.AddSeconds(5)
-        Do Until condition() OrElse DateTime.Now > until
+        Do Until sheet.WindowState = FormWindowState.Minimized OrElse DateTime.Now > until
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
+        Assert.Equal(FormWindowState.Minimized, sheet.WindowState)
     End Sub
 
     <Fact>
@@ -90,8 +92,7 @@ Public Class SheetTests
     Public Sub DoubleClickMinimises()
         RunProgram(Sub(sheet)
                        Deliver(sheet, &HA3, sheet.Left + 10, sheet.Top + 10)
-                       WaitFor(Function() sheet.WindowState = FormWindowState.Minimized)
-                       Assert.Equal(FormWindowState.Minimized, sheet.WindowState)
+                       AssertMinimised(sheet)
                    End Sub)
     End Sub
 
@@ -113,8 +114,7 @@ Public Class SheetTests
     Public Sub MinimiseMenuMinimises()
         RunProgram(Sub(sheet)
                        sheet.tsmiMini.PerformClick()
-                       WaitFor(Function() sheet.WindowState = FormWindowState.Minimized)
-                       Assert.Equal(FormWindowState.Minimized, sheet.WindowState)
+                       AssertMinimised(sheet)
                    End Sub)
     End Sub
 

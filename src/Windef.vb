@@ -19,6 +19,6 @@ Friend Module Windef
 
     ''' <summary>LParam の上位ワード（符号付き）</summary>
     Public Function GET_Y_LPARAM(lp As IntPtr) As Integer
-        Return CInt((((lp.ToInt64() >> 16) And &HFFFF) Xor &H8000) - &H8000)
+        Return GET_X_LPARAM(New IntPtr(lp.ToInt64() >> 16))
     End Function
 End Module

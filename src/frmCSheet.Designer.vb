@@ -28,7 +28,7 @@ Partial Class frmCSheet
         Me.tssSep = New ToolStripSeparator
         Me.tsmiMini = New ToolStripMenuItem
         Me.tssSep2 = New ToolStripSeparator
-        Me.stmiExit = New ToolStripMenuItem
+        Me.tsmiExit = New ToolStripMenuItem
         Me.cmsPopup.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -36,7 +36,7 @@ Partial Class frmCSheet
         '
         Me.cmsPopup.ImageScalingSize = New Size(20, 20)
 
-        Me.cmsPopup.Items.AddRange(New ToolStripItem() {Me.tsmiRed, Me.tsmiGreen, Me.tssSep, Me.tsmiMini, Me.tssSep2, Me.stmiExit})
+        Me.cmsPopup.Items.AddRange(New ToolStripItem() {Me.tsmiRed, Me.tsmiGreen, Me.tssSep, Me.tsmiMini, Me.tssSep2, Me.tsmiExit})
         Me.cmsPopup.Name = "cmsPopup"
         Me.cmsPopup.Size = New Size(147, 120)
         '
@@ -70,11 +70,11 @@ Partial Class frmCSheet
         Me.tssSep2.Name = "tssSep2"
         Me.tssSep2.Size = New Size(143, 6)
         '
-        'stmiExit
+        'tsmiExit
         '
-        Me.stmiExit.Name = "stmiExit"
-        Me.stmiExit.Size = New Size(146, 26)
-        Me.stmiExit.Text = "終了(&X)"
+        Me.tsmiExit.Name = "tsmiExit"
+        Me.tsmiExit.Size = New Size(146, 26)
+        Me.tsmiExit.Text = "終了(&X)"
         '
         'frmCSheet
         '
@@ -101,7 +101,7 @@ Partial Class frmCSheet
     Friend WithEvents tsmiRed As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiGreen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tssSep As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents stmiExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiExit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiMini As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tssSep2 As System.Windows.Forms.ToolStripSeparator
 

@@ -94,7 +94,7 @@ Partial Public Class frmCSheet
         WindowState = FormWindowState.Minimized
     End Sub
     ''' <summary>終了クリック時の処理</summary>
-    Private Sub stmiExit_Click(sender As Object, e As System.EventArgs) Handles stmiExit.Click
+    Private Sub tsmiExit_Click(sender As Object, e As System.EventArgs) Handles tsmiExit.Click
         Close()
     End Sub
 

@@ -121,7 +121,7 @@ Public Class SheetTests
     <Fact>
     Public Sub ExitClosesSheetAndEndsProgram()
         RunProgram(Sub(sheet)
-                       sheet.stmiExit.PerformClick()
+                       sheet.tsmiExit.PerformClick()
                        Assert.True(sheet.IsDisposed)
                    End Sub)
     End Sub

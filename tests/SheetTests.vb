@@ -51,21 +51,22 @@ Public Class SheetTests
     End Sub
 
     ' Points on the 3 x 3 grid of a sheet: 0 = the left or top edge, 1 = inside, 2 = the right or bottom edge.
+    ' Inside, the sheet answers HTCAPTION (2).
     <Theory>
     <InlineData(1, 1, 2)>
-    <InlineData(0, 1, 10)>
-    <InlineData(2, 1, 11)>
-    <InlineData(1, 0, 12)>
-    <InlineData(1, 2, 15)>
-    <InlineData(0, 0, 13)>
-    <InlineData(2, 0, 14)>
-    <InlineData(0, 2, 16)>
-    <InlineData(2, 2, 17)>
+    <InlineData(0, 1, Windef.HTLEFT)>
+    <InlineData(2, 1, Windef.HTRIGHT)>
+    <InlineData(1, 0, Windef.HTTOP)>
+    <InlineData(1, 2, Windef.HTBOTTOM)>
+    <InlineData(0, 0, Windef.HTTOPLEFT)>
+    <InlineData(2, 0, Windef.HTTOPRIGHT)>
+    <InlineData(0, 2, Windef.HTBOTTOMLEFT)>
+    <InlineData(2, 2, Windef.HTBOTTOMRIGHT)>
     Public Sub HitTestDragsInsideAndResizesAtEdgesAndCorners(column As Integer, row As Integer, expected As Integer)
         RunProgram(Sub(sheet)
                        Dim x = {0, sheet.Width \ 2, sheet.Width - 1}(column)
                        Dim y = {0, sheet.Height \ 2, sheet.Height - 1}(row)
-                       Assert.Equal(expected, Deliver(sheet, &H84, sheet.Left + x, sheet.Top + y))
+                       Assert.Equal(expected, Deliver(sheet, Windef.WM_NCHITTEST, sheet.Left + x, sheet.Top + y))
                    End Sub)
     End Sub
 
@@ -73,16 +74,16 @@ Public Class SheetTests
     Public Sub HitTestAtNegativeScreenCoordinates()
         RunProgram(Sub(sheet)
                        sheet.Location = New Point(-600, -500)
-                       Assert.Equal(2, Deliver(sheet, &H84, -600 + sheet.Width \ 2, -500 + sheet.Height \ 2))
-                       Assert.Equal(13, Deliver(sheet, &H84, -600, -500))
-                       Assert.Equal(17, Deliver(sheet, &H84, -600 + sheet.Width - 1, -500 + sheet.Height - 1))
+                       Assert.Equal(2, Deliver(sheet, Windef.WM_NCHITTEST, -600 + sheet.Width \ 2, -500 + sheet.Height \ 2))
+                       Assert.Equal(Windef.HTTOPLEFT, Deliver(sheet, Windef.WM_NCHITTEST, -600, -500))
+                       Assert.Equal(Windef.HTBOTTOMRIGHT, Deliver(sheet, Windef.WM_NCHITTEST, -600 + sheet.Width - 1, -500 + sheet.Height - 1))
                    End Sub)
     End Sub
 
     <Fact>
     Public Sub RightClickShowsMenuAtScreenPoint()
         RunProgram(Sub(sheet)
-                       Deliver(sheet, &HA4, 200, 150)
+                       Deliver(sheet, Windef.WM_NCRBUTTONDOWN, 200, 150)
                        Assert.True(sheet.cmsPopup.Visible)
                        Assert.Equal(New Point(200, 150), sheet.cmsPopup.Location)
                    End Sub)
@@ -91,7 +92,7 @@ Public Class SheetTests
     <Fact>
     Public Sub DoubleClickMinimises()
         RunProgram(Sub(sheet)
-                       Deliver(sheet, &HA3, sheet.Left + 10, sheet.Top + 10)
+                       Deliver(sheet, &HA3, sheet.Left + 10, sheet.Top + 10) ' WM_NCLBUTTONDBLCLK
                        AssertMinimised(sheet)
                    End Sub)
     End Sub
